@@ -4,6 +4,7 @@
 Public Class LauncherTests
 
 	Private Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../"))
+	Private Shared ReadOnly Stub As Byte() = File.ReadAllBytes(Path.Combine(Root, "stubs/bin/Debug/net48/Principal.exe"))
 
 	Private Shared Function NewFolder(ParamArray empty As String()) As String
 		Dim folder = Directory.CreateTempSubdirectory().FullName
@@ -16,8 +17,7 @@ Public Class LauncherTests
 
 	' Puts the stand-in in the folder under the name, with the build marker "32" or "64" appended.
 	Private Shared Sub Put(folder As String, name As String, build As String)
-		Dim stub = File.ReadAllBytes(Path.Combine(Root, "stubs/bin/Debug/net48/Principal.exe"))
-		File.WriteAllBytes(Path.Combine(folder, name), stub.Concat(Text.Encoding.ASCII.GetBytes(build)).ToArray())
+		File.WriteAllBytes(Path.Combine(folder, name), Stub.Concat(Text.Encoding.ASCII.GetBytes(build)).ToArray())
 	End Sub
 
 	' The build marker of the file, or Nothing when it is missing.
