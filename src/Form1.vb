@@ -44,7 +44,7 @@ Public Class Form1
 			End If
 			' Shell returns without waiting for the program, so the launcher can end straight
 			' after starting it.
-			Call Shell(Application.StartupPath & "\PrincipalH.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalH.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\PellarixFastFood.accdb") Then
 			' The same pattern applies to this edition and every one below, each with its own base
@@ -63,7 +63,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalH_F64.exe", Application.StartupPath & "\PrincipalH_F.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalH_F.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalH_F.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\PellarixCopas.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalH_C32.exe") Then
@@ -80,7 +80,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalH_C64.exe", Application.StartupPath & "\PrincipalH_C.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalH_C.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalH_C.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\SHosteleria.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalHS_32.exe") Then
@@ -97,7 +97,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalHS_64.exe", Application.StartupPath & "\PrincipalHS.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalHS.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalHS.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\SFastFood.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalFS_32.exe") Then
@@ -114,7 +114,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalFS_64.exe", Application.StartupPath & "\PrincipalFS.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalFS.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalFS.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\SCopas.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalCS_32.exe") Then
@@ -131,7 +131,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalCS_64.exe", Application.StartupPath & "\PrincipalCS.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalCS.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalCS.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\tpvHosteleria.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalH123_32.exe") Then
@@ -148,7 +148,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalH123_64.exe", Application.StartupPath & "\PrincipalH123.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalH123.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalH123.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\TPVFastFood.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalF123_32.exe") Then
@@ -165,7 +165,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalF123_64.exe", Application.StartupPath & "\PrincipalF123.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalF123.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalF123.exe""", AppWinStyle.MinimizedFocus)
 
 		ElseIf IO.File.Exists(Application.StartupPath & "\TPVCopas.accdb") Then
 			If IO.File.Exists(Application.StartupPath & "\PrincipalC123_32.exe") Then
@@ -182,7 +182,7 @@ Public Class Form1
 
 				IO.File.Copy(Application.StartupPath & "\PrincipalC123_64.exe", Application.StartupPath & "\PrincipalC123.exe")
 			End If
-			Call Shell(Application.StartupPath & "\PrincipalC123.exe", AppWinStyle.MinimizedFocus)
+			Call Shell("""" & Application.StartupPath & "\PrincipalC123.exe""", AppWinStyle.MinimizedFocus)
 		End If
 
 		End
