@@ -35,10 +35,11 @@ Public Class LauncherTests
 		Using launcher = Process.Start(start)
 			Assert.True(launcher.WaitForExit(60000), "the launcher did not end")
 		End Using
-		' Shell does not wait for the program, so it may write after the launcher has ended.
+		' Shell does not wait for the program, so it may write after the launcher has ended, and
+		' started.txt exists before its line is written.
 		Dim started = Path.Combine(folder, "started.txt")
 		Dim waited = Stopwatch.StartNew()
-		Do Until File.Exists(started) OrElse waited.ElapsedMilliseconds > 5000
+		Do Until File.Exists(started) AndAlso File.ReadAllText(started).EndsWith(vbLf) OrElse waited.ElapsedMilliseconds > 5000
 			Threading.Thread.Sleep(100)
 		Loop
 		Return If(File.Exists(started), File.ReadAllLines(started), {})
